@@ -44,6 +44,7 @@ Partial Class frmMain
         Me.btnBrowse = New System.Windows.Forms.Button()
         Me.tbInputFile = New System.Windows.Forms.TextBox()
         Me.btnBegin = New System.Windows.Forms.Button()
+        Me.btnExit = New System.Windows.Forms.Button()
         Me.ssStatusBar = New System.Windows.Forms.StatusStrip()
         Me.tsStatusLbl = New System.Windows.Forms.ToolStripStatusLabel()
         Me.ToolStripProgressBar1 = New System.Windows.Forms.ToolStripProgressBar()
@@ -211,6 +212,15 @@ Partial Class frmMain
         Me.btnBegin.Text = "Begin Process"
         Me.btnBegin.UseVisualStyleBackColor = True
         '
+        'btnExit
+        '
+        Me.btnExit.Location = New System.Drawing.Point(122, 149)
+        Me.btnExit.Name = "btnExit"
+        Me.btnExit.Size = New System.Drawing.Size(95, 48)
+        Me.btnExit.TabIndex = 4
+        Me.btnExit.Text = "Exit"
+        Me.btnExit.UseVisualStyleBackColor = True
+        '
         'ssStatusBar
         '
         Me.ssStatusBar.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsStatusLbl, Me.ToolStripProgressBar1})
@@ -250,6 +260,7 @@ Partial Class frmMain
         Me.AutoSize = True
         Me.ClientSize = New System.Drawing.Size(333, 235)
         Me.Controls.Add(Me.ssStatusBar)
+        Me.Controls.Add(Me.btnExit)
         Me.Controls.Add(Me.btnBegin)
         Me.Controls.Add(Me.gbInput)
         Me.Controls.Add(Me.tsToolbar)
@@ -287,6 +298,7 @@ Partial Class frmMain
     Friend WithEvents btnBrowse As System.Windows.Forms.Button
     Friend WithEvents tbInputFile As System.Windows.Forms.TextBox
     Friend WithEvents btnBegin As System.Windows.Forms.Button
+    Friend WithEvents btnExit As System.Windows.Forms.Button
     Friend WithEvents ssStatusBar As System.Windows.Forms.StatusStrip
     Friend WithEvents tsStatusLbl As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents BackgroundWorker1 As System.ComponentModel.BackgroundWorker
