@@ -183,14 +183,14 @@ Public Class frmComplete
             msg &= vbTab & Space(9) & "iii." & Space(4) & "Verify the Institution Register Summary." &
                 Environment.NewLine
 
-            msg &= vbTab & Space(9) & "iv." & Space(4) & "Sign and FAX the Confirmation Sheet and" &
+            msg &= vbTab & Space(9) & "iv." & Space(5) & "Sign and FAX the Confirmation Sheet and" &
                 Environment.NewLine &
                 vbTab & Space(9) & Space(8) & "supplemental reports (if applicable) to" &
                 Environment.NewLine &
                 vbTab & Space(9) & Space(8) & "555-555-0100." &
                 Environment.NewLine
 
-            msg &= vbTab & Space(9) & "v." & Space(4) & "Your institution’s HMDA submission is NOT" &
+            msg &= vbTab & Space(9) & "v." & Space(6) & "Your institution’s HMDA submission is NOT" &
                 Environment.NewLine &
                 vbTab & Space(9) & Space(8) & "COMPLETE until the signed Confirmation Sheet" &
                 Environment.NewLine &

@@ -48,8 +48,8 @@ Public Class frmMain
         Dim streamIn As New IO.StreamReader(fileIn)
 
         ' Padding to 380 keeps every Substring below in range on a short header line. The furthest
-        ' read is 290 + 12 = 302.
-        Dim header As String = streamIn.ReadLine.PadRight(380)
+        ' read is 290 + 12 = 302. An empty file reads as a blank line.
+        Dim header As String = If(streamIn.ReadLine, "").PadRight(380)
         Dim filesize As Integer = fileIn.Length
         fileIn.Close()
 
@@ -156,14 +156,20 @@ Public Class frmMain
         If returnValue = False Then
             MessageBox.Show("There was an error encrypting the file.", "E R R O R", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
+        e.Result = returnValue
 
     End Sub
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
 
-        ' This runs on the UI thread. The controls are enabled again only after the modal dialog
-        ' closes.
-        frmComplete.ShowDialog(Me)
+        ' This runs on the UI thread. The completion dialog is shown only when the file was
+        ' encrypted, and the controls are enabled again only after it closes. A False result has
+        ' had its message from DoWork; an exception from DoWork gets the same message here.
+        If e.Error IsNot Nothing Then
+            MessageBox.Show("There was an error encrypting the file.", "E R R O R", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        ElseIf e.Result Then
+            frmComplete.ShowDialog(Me)
+        End If
 
         tsStatusLbl.Text = "Ready"
         ToolStripProgressBar1.Value = 0

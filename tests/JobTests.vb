@@ -61,7 +61,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Encrypt_WritesTheEncFileBesideTheInputThatDecryptsBackToIt()
+    Public Sub Encrypt_WritesTheEncFileBesideTheInputThatDecryptsBackToItAndShowsAFailureInstead()
         Dim input As String = Ui.DataFile(Ui.Hmda("2014"))
         Dim busy As Boolean
         Ui.Run(Sub()
@@ -72,6 +72,29 @@ Public Class JobTests
                End Sub)
         Assert.True(busy)
         Assert.Equal(File.ReadAllBytes(input), Ui.Decrypt(EncFile(input, "H0000012345_7_2014x.enc")))
+
+        ' A folder in the .enc file's place can't be written to: the error shows, the completion dialog doesn't.
+        Dim blocked As String = Ui.DataFile(Ui.Hmda("2014"))
+        Directory.CreateDirectory(EncFile(blocked, "H0000012345_7_2014x.enc"))
+        Dim message As String = Nothing, completed As Boolean
+        Ui.Run(Sub()
+                   Dim main As frmMain = MainWindow()
+                   Dim dialog As frmComplete = Global.Encryption_Utility.My.MyProject.Forms.frmComplete
+                   AddHandler dialog.Shown, Sub()
+                                                completed = True
+                                                dialog.BeginInvoke(New Action(AddressOf dialog.btnOK.PerformClick))
+                                            End Sub
+                   main.Show()
+                   main.tbInputFile.Text = blocked
+                   Ui.OnNextDialog("MessageBoxForm", Sub(box)
+                                                         message = Ui.MessageOf(box)
+                                                         box.Close()
+                                                     End Sub)
+                   main.btnBegin.PerformClick()
+                   Ui.WaitUntil(Function() message IsNot Nothing AndAlso main.btnBegin.Enabled)
+               End Sub)
+        Assert.Equal("There was an error encrypting the file.", message)
+        Assert.False(completed)
     End Sub
 
     <Fact>
