@@ -1,5 +1,4 @@
 Public Class frmMain
-    Dim marker As String = "x"
     Dim fileName As String
     Friend newFileName As String
 
