@@ -27,7 +27,7 @@ Public Class frmComplete
     ''' Runs on Shown, not Load, so every Friend field must be set before the form is shown. Values
     ''' changed after that never reach the text.
     ''' </summary>
-    Private Sub frmComplete_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
+    Private Sub frmComplete_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
 
         msg = "The encrypted file has been successfully prepared for submission over the Internet. The path to locate the encrypted file for submission is:" &
             Environment.NewLine
