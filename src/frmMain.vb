@@ -121,9 +121,9 @@ Public Class frmMain
             End If
         End If
 
-        ' Integer division rounds the result, so 2,500,000 / 1,000,000 gives 2.5, which is stored
-        ' as 2. Each progress report adds one step, so the bar fills by chunk count, not by
-        ' percentage.
+        ' The quotient is rounded when it is stored in the Integer Maximum, so 2,500,000 /
+        ' 1,000,000 gives 2.5, which is stored as 2. Each progress report adds one step, so the
+        ' bar fills by chunk count, not by percentage.
         ToolStripProgressBar1.Maximum = filesize / classEncryptor.ChunkSize
         ToolStripProgressBar1.Enabled = True
         tsStatusLbl.Text = "Encrypting..."
